@@ -111,7 +111,7 @@ Public Class FrmC72
         DGV1.Columns.Add("dat", "日期")
         DGV1.Columns.Add("printUsr", "列印者")
         DGV1.Columns.Add("printDat", "列印日")
-        DGV1.Columns.Add("printTim", "列印者")
+        DGV1.Columns.Add("printTim", "列印時間")
 
         DGV1.Columns("chk").Width = 40
         DGV1.Columns("id").Width = 100

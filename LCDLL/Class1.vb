@@ -229,4 +229,22 @@ Public Module Class1
     End Sub
 #End Region
 
+#Region "Part 002 UpdateQuery"
+#End Region
+
+#Region "Look-up dialogs"
+#End Region
+
+#Region "Part 004 FormA1"
+#End Region
+
+#Region "Part 005 FormB4"
+#End Region
+
+#Region "Part 006 FormC1 C06-C35"
+#End Region
+
+#Region "Part 006 FormC1 C41-C54"
+#End Region
+
 End Module

@@ -5,14 +5,16 @@
 set -euo pipefail
 cd "$(dirname "$0")"
 export MONO_IOMAP=all
+# DB_SOCKET points the set-up at another MariaDB server than the system's (a developer's own).
+sql() { mysql -uroot ${DB_SOCKET:+--socket=$DB_SOCKET} "$@"; }
 
 db() {
   if [ ! -f /etc/mysql/mariadb.conf.d/99-lc.cnf ]; then
     printf '[mysqld]\nlower_case_table_names=1\ncharacter-set-server=utf8mb4\ncollation-server=utf8mb4_general_ci\n' > /etc/mysql/mariadb.conf.d/99-lc.cnf
     service mariadb stop >/dev/null 2>&1 || true
   fi
-  mysqladmin ping >/dev/null 2>&1 || service mariadb start
-  mysql -uroot <<'SQL'
+  mysqladmin ${DB_SOCKET:+--socket=$DB_SOCKET} ping >/dev/null 2>&1 || service mariadb start
+  sql <<'SQL'
 CREATE DATABASE IF NOT EXISTS lc CHARACTER SET utf8mb4;
 CREATE DATABASE IF NOT EXISTS tmp CHARACTER SET utf8mb4;
 CREATE USER IF NOT EXISTS 'sa'@'localhost' IDENTIFIED BY 'CHANGE_ME';
@@ -20,8 +22,8 @@ CREATE USER IF NOT EXISTS 'sa'@'127.0.0.1' IDENTIFIED BY 'CHANGE_ME';
 CREATE USER IF NOT EXISTS 'sa'@'%' IDENTIFIED BY 'CHANGE_ME';
 GRANT ALL ON *.* TO 'sa'@'localhost', 'sa'@'127.0.0.1', 'sa'@'%';
 SQL
-  for f in schema/lc*.sql; do mysql -uroot lc < "$f"; done
-  for f in schema/tmp*.sql; do mysql -uroot tmp < "$f"; done
+  for f in schema/lc*.sql; do sql lc < "$f"; done
+  for f in schema/tmp*.sql; do sql tmp < "$f"; done
 }
 
 case "${1:-}" in

@@ -232,9 +232,6 @@ Public Module Class1
 #Region "Part 002 UpdateQuery"
 #End Region
 
-#Region "Look-up dialogs"
-#End Region
-
 #Region "Part 004 FormA1"
 #End Region
 

@@ -40,6 +40,7 @@ Public Module Class1
         dbPassword = TXTRead(f, "password")
         LogUsr = TXTRead(f, "usr")
         LogEmID = TXTRead(f, "emid")
+        LoadProfile(f)
     End Sub
 
     ''' <summary>The value stored under key in a file of key=value lines; "" when it is not there.</summary>
@@ -230,6 +231,41 @@ Public Module Class1
 #End Region
 
 #Region "Part 002 UpdateQuery"
+    ' This installation's company profile, from the settings, sent to the vendor's server.
+    Public myName, myEName, myPscd, myTel, myFax, myBoss, myAddr As String
+    Private lichenIP As String = ""
+
+    Private Sub LoadProfile(ByVal f As String)
+        lichenIP = TXTRead(f, "lichenip")
+        myName = TXTRead(f, "myname")
+        myEName = TXTRead(f, "myename")
+        myPscd = TXTRead(f, "mypscd")
+        myTel = TXTRead(f, "mytel")
+        myFax = TXTRead(f, "myfax")
+        myBoss = TXTRead(f, "myboss")
+        myAddr = TXTRead(f, "myaddr")
+    End Sub
+
+    ''' <summary>The address of the vendor's server (setting lichenip).</summary>
+    Public Function GetLichenIP() As String
+        Return lichenIP
+    End Function
+
+    ''' <summary>SqlqueryW against the server at ip.</summary>
+    Public Function SqlqueryIP(ByVal ip As String, ByVal sql As String, ByVal db As String, ByVal flag As Boolean) As DataTable
+        Return RunSql(ip, sql, db, flag)
+    End Function
+
+    ''' <summary>This computer's address: the first IPv4 address of an interface that is up, else loopback.</summary>
+    Public Function GetOutIP() As String
+        For Each n As Net.NetworkInformation.NetworkInterface In Net.NetworkInformation.NetworkInterface.GetAllNetworkInterfaces()
+            If n.OperationalStatus <> Net.NetworkInformation.OperationalStatus.Up OrElse n.NetworkInterfaceType = Net.NetworkInformation.NetworkInterfaceType.Loopback Then Continue For
+            For Each a As Net.NetworkInformation.UnicastIPAddressInformation In n.GetIPProperties().UnicastAddresses
+                If a.Address.AddressFamily = Net.Sockets.AddressFamily.InterNetwork AndAlso Not Net.IPAddress.IsLoopback(a.Address) Then Return a.Address.ToString()
+            Next
+        Next
+        Return Net.IPAddress.Loopback.ToString()
+    End Function
 #End Region
 
 #Region "Look-up dialogs"

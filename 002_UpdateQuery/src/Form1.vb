@@ -4,6 +4,10 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
     Dim myCMD As MySqlCommand
+    Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        UploadParaData()
+        Me.Close()
+    End Sub
     Private Sub UpdateDB2(ByVal sqlstr As String)
         Try
             myCMD.CommandText = sqlstr

@@ -242,6 +242,115 @@ Public Module Class1
 #End Region
 
 #Region "Part 006 FormC1 C41-C54"
+    ''' <summary>UnMnyC to two places, as FrmC41 calls it with the value alone.</summary>
+    Public Function UnMnyC(ByVal x As Object) As Decimal
+        Return UnMnyC(x, 2)
+    End Function
+
+    ' The pay items of sal_month in the slots of GetSalary's salD (slot 10 is not used).
+    Private ReadOnly SalCols As String() = {"", "", "sup1", "sup2", "sup3", "sup4", "sup5", "sup6", "TotalSalMny", "otherMny", "",
+                                            "mny1", "mny2", "hMny1", "paysupmny", "wMny1", "totalMny", "trueMny", "say"}
+    Private b44Seq As Integer
+
+    ''' <summary>
+    ''' The employee's pay for month mon ("yyyy/MM") from sal_month: salD(0) = id, (1) = name,
+    ''' (2..18) = the pay items in the order of SalCols; "0" when the month has no row.
+    ''' </summary>
+    Public Sub GetSalary(ByVal emID As String, ByVal mon As String, ByRef salD() As String)
+        ReDim salD(18)
+        Dim sal As DataTable = SqlqueryP("select * from sal_month where emid=@p0 and mon=@p1", "lc", emID, mon)
+        Dim emp As DataTable = SqlqueryP("select name from emp_bas where id=@p0", "lc", emID)
+        salD(0) = emID
+        salD(1) = If(emp.Rows.Count > 0, emp.Rows(0)("name") & "", "")
+        salD(10) = ""
+        For k As Integer = 2 To 18
+            If SalCols(k) <> "" Then salD(k) = If(sal.Rows.Count > 0, CStr(UnMnyC(sal.Rows(0)(SalCols(k)), 2)), "0")
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Writes the employee's payslip for month mon into tmp.b44tmp for LogUsr, one row a pay item;
+    ''' first starts the run, whose rows are numbered on in seq across the employees.
+    ''' </summary>
+    Public Sub InsertIntoSalary(ByVal emID As String, ByVal mon As String, ByVal first As Boolean)
+        If first Then b44Seq = 0
+        Dim salD() As String = Nothing
+        GetSalary(emID, mon, salD)
+        For k As Integer = 2 To 18
+            If SalCols(k) = "" Then Continue For
+            b44Seq += 1
+            SqlqueryP("insert into b44tmp(usr,seq,emid,emname,mon,item,mny) values(@p0,@p1,@p2,@p3,@p4,@p5,@p6)", "tmp",
+                      LogUsr, b44Seq, emID, salD(1), mon, SalCols(k), UnMnyC(salD(k), 2))
+        Next
+    End Sub
+
+    ''' <summary>Rows of (key, quantity) into ary(i, 0..1); max = the last row index, -1 for none.</summary>
+    Private Sub ToAry(ByVal dt As DataTable, ByRef ary(,) As String, ByRef max As Integer, ByVal extra As Integer)
+        max = dt.Rows.Count - 1
+        ReDim ary(max + extra, 1)
+        For i As Integer = 0 To max
+            ary(i, 0) = dt.Rows(i)(0) & ""
+            ary(i, 1) = CStr(UnMnyC(dt.Rows(i)(1), 2))
+        Next
+    End Sub
+
+    ''' <summary>Rework in process as of qDat, per item: rAry(i, 0) = item, (i, 1) = quantity.</summary>
+    Public Sub GetReAct(ByVal qDat As String, ByRef rAry(,) As String, ByRef rMax As Integer)
+        ToAry(SqlqueryP("select itemno,sum(num) from rework_io where dat<=@p0 group by itemno having sum(num)<>0 order by itemno", "lc", qDat), rAry, rMax, 0)
+    End Sub
+
+    ''' <summary>Rework in process of one item as of qDat, per supplier: cAry(j, 0) = supplier, (j, 1) = quantity.</summary>
+    Public Sub GetReActItem(ByVal qDat As String, ByVal itemNo As String, ByRef cAry(,) As String, ByRef cMax As Integer)
+        ToAry(SqlqueryP("select compid,sum(num) from rework_io where dat<=@p0 and itemno=@p1 group by compid having sum(num)<>0 order by compid", "lc", qDat, itemNo), cAry, cMax, 0)
+    End Sub
+
+    ''' <summary>
+    ''' Rework in process of one item at one supplier as of qDat, per work order: mAry(m, 0) = work
+    ''' order, (m, 1) = quantity; the last row, 累計製令量, is their total.
+    ''' </summary>
+    Public Sub GetReActCompMaker(ByVal qDat As String, ByVal itemNo As String, ByVal compID As String, ByRef mAry(,) As String, ByRef mMax As Integer)
+        ToAry(SqlqueryP("select makerid,sum(num) from rework_io where dat<=@p0 and itemno=@p1 and compid=@p2 group by makerid having sum(num)<>0 order by makerid", "lc", qDat, itemNo, compID), mAry, mMax, 1)
+        Dim total As Decimal = 0
+        For m As Integer = 0 To mMax
+            total += UnMnyC(mAry(m, 1), 2)
+        Next
+        mMax += 1
+        mAry(mMax, 0) = "累計製令量"
+        mAry(mMax, 1) = CStr(total)
+    End Sub
+
+    ''' <summary>
+    ''' The time from dat1 tim1 to dat2 tim2 ("yyyy/MM/dd", "HHmm") of the employee's work row on wDat:
+    ''' hours to two places for unit "H", else minutes; 0 when a date is not a date.
+    ''' </summary>
+    Public Function GetDifMin2(ByVal emID As String, ByVal wDat As String, ByVal dat1 As String, ByVal tim1 As String, ByVal dat2 As String, ByVal tim2 As String, ByVal unit As String) As Decimal
+        If StDat(dat1) = "" OrElse StDat(dat2) = "" Then Return 0
+        Dim t1 As Date = CDate(StDat(dat1)).AddHours(Val(Strings.Left(tim1, 2))).AddMinutes(Val(Mid(tim1, 3, 2)))
+        Dim t2 As Date = CDate(StDat(dat2)).AddHours(Val(Strings.Left(tim2, 2))).AddMinutes(Val(Mid(tim2, 3, 2)))
+        Dim mins As Decimal = CDec((t2 - t1).TotalMinutes)
+        Return If(unit = "H", UnMnyC(mins / 60, 2), mins)
+    End Function
+
+    ''' <summary>
+    ''' The employee's efficiency % over the work rows (maker_work) of wDat: good pieces against
+    ''' hours × pph (rsWAY: item_way) of the rows that have both.
+    ''' </summary>
+    Public Function GetEmpAveEff(ByVal emID As String, ByVal wDat As String, ByVal rsWAY As DataTable) As Decimal
+        Dim std As Decimal = 0, ok As Decimal = 0
+        For Each r As DataRow In SqlqueryP("select maker_work.*,maker_main.itemno from maker_work left join maker_main on maker_work.makerid=maker_main.id where maker_work.emid=@p0 and maker_work.wdat=@p1", "lc", emID, wDat).Rows
+            Dim way As DataRow() = rsWAY.Select("itemno='" & Replace(r("itemno") & "", "'", "''") & "' and procid='" & Replace(r("procid") & "", "'", "''") & "'")
+            Dim hh As Decimal = GetDifMin2(emID, wDat, r("dat1") & "", r("tim1") & "", r("dat2") & "", r("tim2") & "", "H")
+            If way.Length = 0 OrElse hh = 0 Then Continue For
+            std += hh * UnMnyC(way(0)("pph"), 2)
+            ok += UnMnyC(r("oknum"), 2)
+        Next
+        Return If(std = 0, 0D, UnMnyC(ok / std * 100, 2))
+    End Function
+
+    ''' <summary>The employee's approved leave hours (emp_leave) of the leaves that cover wDat.</summary>
+    Public Function GetEmpVacHH(ByVal emID As String, ByVal wDat As String) As Decimal
+        Return UnMnyC(SqlqueryP("select sum(hh) from emp_leave where emid=@p0 and dat1<=@p1 and dat2>=@p1 and enable=1", "lc", emID, wDat).Rows(0)(0), 2)
+    End Function
 #End Region
 
 End Module

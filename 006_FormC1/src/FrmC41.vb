@@ -138,7 +138,7 @@ Public Class FrmC41
 
                 ' Values are matched to the column list by position only, so reordering either
                 ' list means reordering the other the same way.
-                SqlqueryW("insert into c41tmp(emid,emname,sup1,sup2,sup3,sup4,sup5,sup6,paysupmny,say,mny1,mny2,hMny1,wMny1,TotalSalMny,otherMny,totalMny,trueMny,usr) " & _
+                SqlqueryW("insert into c41tmp(emid,emname,sup1,sup2,sup3,sup4,sup5,sup6,TotalSalMny,otherMny,mny1,mny2,hMny1,paysupmny,wMny1,totalMny,trueMny,say,usr) " & _
                           "values('" & Replace(emID, "'", "''") & "','" & Replace(emName, "'", "''") & "'," & sup1 & "," & sup2 & "," & sup3 & "," & sup4 & "," & sup5 & "," & sup6 _
                           & "," & TotalSalMny & "," & otherMny & "," & mny1 & "," & mny2 & "," & hMny1 & "," & paysupmny & "," & wMny1 & "," & totalMny & "," & trueMny & "," & say & ",'" & Replace(LogUsr, "'", "''") & "')", "tmp", True)
             Next

@@ -105,7 +105,7 @@ Public Class FrmC50
         cusID2 = Trim(Strings.Left(TextBox4.Text, 10))
         cusSTR = " and pos_nettic_main.cusid>='" & SqlStr(cusID1) & "' and pos_nettic_main.cusid<='" & SqlStr(cusID2) & "'"
         itemNo1 = Trim(TextBox5.Text) : itemNo2 = Trim(TextBox6.Text) : itemSTR = ""
-        If CheckBox1.Checked = True Then itemSTR = " and pos_nettic_item.itemno>='" & SqlStr(itemNo1) & "' and pos_nettic_main.itemno<='" & SqlStr(itemNo2) & "'"
+        If CheckBox1.Checked = True Then itemSTR = " and pos_nettic_item.itemno>='" & SqlStr(itemNo1) & "' and pos_nettic_item.itemno<='" & SqlStr(itemNo2) & "'"
         ticSTR = ""
         If CheckBox2.Checked = True Then ticSTR = " and pos_nettic_main.id='" & SqlStr(Trim(TextBox7.Text)) & "'"
         buyNameSTR = ""

@@ -159,7 +159,7 @@ Public Class FrmC53
         compSTR = " and pr_main.compid>='" & SqlStr(compID1) & "' and pr_main.compid<='" & SqlStr(compID2) & "'"
         ' The supplier range always applies to return and allowance slips, whatever CheckBox1
         ' says; with the box cleared, the text boxes still give the bounds.
-        rsx = SqlqueryW("select * from pr_item,pr_main where dat>='" & SqlStr(dat1) & "' and dat<='" & SqlStr(dat2) & "' and enable=1" & compSTR, "lc", True)
+        rsx = SqlqueryW("select pr_main.id,pr_main.dat as dutydat,pr_main.compid,sum(pr_item.num*pr_item.price+pr_item.say) as mny from pr_item,pr_main where pr_item.id=pr_main.id and dat>='" & SqlStr(dat1) & "' and dat<='" & SqlStr(dat2) & "' and enable=1" & compSTR & " group by pr_main.id,pr_main.dat,pr_main.compid", "lc", True)
         If rsx.Rows.Count > 0 Then
             PB1.Minimum = 0
             PB1.Maximum = rsx.Rows.Count

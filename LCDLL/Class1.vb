@@ -239,6 +239,136 @@ Public Module Class1
 #End Region
 
 #Region "Part 006 FormC1 C06-C35"
+    ' Stock lives in lc.item_flow: each row moves num of itemno from outcompid to incompid on dat.
+    ' A move into "_IN" (入庫) adds to stock, a move out of "_OUT" (發料) takes from it, and what
+    ' has moved to a supplier and not yet away from it is its work in process.
+
+    ''' <summary>ary(i, 0) = item, ary(i, 1) = quantity, from the rows of dt (columns itemno, num).</summary>
+    Private Sub FillItemAry(ByVal dt As DataTable, ByRef ary(,) As String, ByRef max As Integer)
+        max = dt.Rows.Count - 1
+        ReDim ary(Math.Max(max, 0), 1)
+        For i As Integer = 0 To max
+            ary(i, 0) = dt.Rows(i)("itemno") & ""
+            ary(i, 1) = QtyText(dt.Rows(i)("num"))
+        Next
+    End Sub
+
+    Private Function QtyText(ByVal x As Object) As String
+        Return UnMnyC(x, 4).ToString("0.####", CultureInfo.InvariantCulture)
+    End Function
+
+    ''' <summary>Stock per item as of dat.</summary>
+    Public Sub GetBLN(ByVal dat As String, ByRef ary(,) As String, ByRef max As Integer)
+        FillItemAry(SqlqueryP("select itemno,sum(if(incompid='_IN',num,0))-sum(if(outcompid='_OUT',num,0)) as num from item_flow where dat<=@p0 group by itemno having num<>0 order by itemno", "lc", dat), ary, max)
+    End Sub
+
+    ''' <summary>Work in process per item as of dat at the suppliers whose runact is 1; compID DBNull = all of them.</summary>
+    Private Sub GetActOf(ByVal dat As String, ByVal compID As Object, ByRef ary(,) As String, ByRef max As Integer)
+        FillItemAry(SqlqueryP("select itemno,sum(n) as num from (select itemno,incompid as compid,num as n from item_flow where dat<=@p0 union all select itemno,outcompid,-num from item_flow where dat<=@p0) f,comp_bas where f.compid=comp_bas.id and comp_bas.runact=1 and (@p1 is null or comp_bas.id=@p1) group by itemno having num<>0 order by itemno", "lc", dat, compID), ary, max)
+    End Sub
+
+    ''' <summary>Work in process (在製) per item as of dat.</summary>
+    Public Sub GetAct(ByVal dat As String, ByRef ary(,) As String, ByRef max As Integer)
+        GetActOf(dat, DBNull.Value, ary, max)
+    End Sub
+
+    ''' <summary>Work in process per item as of dat at supplier compID.</summary>
+    Public Sub GetActComp(ByVal dat As String, ByVal compID As String, ByRef ary(,) As String, ByRef max As Integer)
+        GetActOf(dat, compID, ary, max)
+    End Sub
+
+    ''' <summary>Purchased and not yet received per item (cp_item less cp_initem), on open approved purchases due by dat.</summary>
+    Public Sub GetCpNotIN(ByVal dat As String, ByRef ary(,) As String, ByRef max As Integer)
+        FillItemAry(SqlqueryP("select itemno,sum(n) as num from (select cp_item.itemno,cp_item.num-ifnull((select sum(innum) from cp_initem where cp_initem.id=cp_item.id and cp_initem.seq=cp_item.seq),0) as n from cp_item,cp_main where cp_main.id=cp_item.id and cp_main.enable=1 and (cp_main.clos=0 or cp_main.clos is null) and cp_item.cpdat<=@p0) a where n>0 group by itemno order by itemno", "lc", dat), ary, max)
+    End Sub
+
+    ''' <summary>
+    ''' Available quantity per item (fcAry) once the open order lines (tic_item, and the open
+    ''' pos_nettic orders), taken by ship date, are served from stock (blnAry) and work in process
+    ''' (actAry): a line takes what its item has; the shortfall goes down the item's BOM, one level
+    ''' at a time, and stays on an item that has none. ticAry rows are the charges: (i, 0) = order,
+    ''' (1) = seq, (2) = item, (3) = quantity. dat is the date the stock stands at.
+    ''' </summary>
+    Public Sub GetForcastBln(ByVal dat As String, ByRef fcAry(,) As String, ByRef fcMax As Integer, ByRef ticAry(,) As String, ByRef ticMax As Integer,
+                             ByVal blnAry(,) As String, ByVal blnMax As Integer, ByVal actAry(,) As String, ByVal actMax As Integer)
+        Dim have As New Dictionary(Of String, Decimal)
+        For i As Integer = 0 To blnMax
+            have(blnAry(i, 0)) = UnMnyC(blnAry(i, 1), 4)
+        Next
+        For i As Integer = 0 To actMax
+            have(actAry(i, 0)) = If(have.ContainsKey(actAry(i, 0)), have(actAry(i, 0)), 0D) + UnMnyC(actAry(i, 1), 4)
+        Next
+        Dim charges As New List(Of String())
+        Dim bomDT As DataTable = Nothing
+        For Each r As DataRow In SqlqueryP("select id,seq,itemno,num-ifnull(outnum,0) as num,ticdat as dat from tic_item where num>ifnull(outnum,0) and id in (select id from tic_main where clos=0 or clos is null) " &
+                                           "union all select pos_nettic_item.id,pos_nettic_item.seq,itemno,num,dat from pos_nettic_item,pos_nettic_main where pos_nettic_item.id=pos_nettic_main.id and (clos=0 or clos is null) order by dat,id,seq", "lc").Rows
+            ChargeOrder(bomDT, have, charges, r("id") & "", r("seq") & "", r("itemno") & "", UnMnyC(r("num"), 4))
+        Next
+        fcMax = have.Count - 1
+        ReDim fcAry(Math.Max(fcMax, 0), 1)
+        Dim k As Integer = 0
+        For Each p In have
+            fcAry(k, 0) = p.Key
+            fcAry(k, 1) = QtyText(p.Value)
+            k += 1
+        Next
+        ticMax = charges.Count - 1
+        ReDim ticAry(Math.Max(ticMax, 0), 3)
+        For i As Integer = 0 To ticMax
+            For c As Integer = 0 To 3
+                ticAry(i, c) = charges(i)(c)
+            Next
+        Next
+    End Sub
+
+    Private Sub ChargeOrder(ByRef bomDT As DataTable, ByVal have As Dictionary(Of String, Decimal), ByVal charges As List(Of String()), ByVal ticNo As String, ByVal seq As String, ByVal itemNo As String, ByVal qty As Decimal)
+        Dim a As Decimal = If(have.ContainsKey(itemNo), have(itemNo), 0D)
+        Dim bom(,) As String = Nothing, bomMax As Integer = -1
+        If a < qty Then GetBom(bomDT, itemNo, bom, bomMax, "CHILD", False, qty - Math.Max(a, 0), 0)
+        Dim take As Decimal = If(bomMax < 0, qty, Math.Max(a, 0))
+        have(itemNo) = a - take
+        If take <> 0 Then charges.Add({ticNo, seq, itemNo, QtyText(take)})
+        For j As Integer = 0 To bomMax
+            ChargeOrder(bomDT, have, charges, ticNo, seq, bom(j, 0), UnMnyC(bom(j, 3), 4))
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Appends the children of mainID in item_bom (bomDT, read when Nothing) after row max of ary:
+    ''' (i, 0) = child, (3) = its quantity for qty of mainID, (4) = its name, (6) = level, (7) = notes;
+    ''' with multiLevel their children follow each at level + 1. mode "CHILD" is the only one used.
+    ''' </summary>
+    Public Sub GetBom(ByRef bomDT As DataTable, ByVal mainID As String, ByRef ary(,) As String, ByRef max As Integer, ByVal mode As String, ByVal multiLevel As Boolean, ByVal qty As Decimal, ByVal level As Integer)
+        If bomDT Is Nothing Then bomDT = SqlqueryW("select item_bom.mainid,item_bom.childid,item_bom.num,item_bom.seq,item_bom.notes,item_bas.name from item_bom left join item_bas on item_bom.childid=item_bas.id", "lc", True)
+        For Each r As DataRow In bomDT.Select("mainid='" & Replace(mainID, "'", "''") & "'", "seq,childid")
+            Dim old(,) As String = ary
+            ReDim ary(max + 1, 7)
+            For i As Integer = 0 To max
+                For c As Integer = 0 To 7
+                    ary(i, c) = old(i, c)
+                Next
+            Next
+            max += 1
+            Dim num As Decimal = UnMnyC(r("num"), 10) * qty
+            ary(max, 0) = r("childid") & ""
+            ary(max, 3) = num.ToString(CultureInfo.InvariantCulture)
+            ary(max, 4) = r("name") & ""
+            ary(max, 6) = CStr(level)
+            ary(max, 7) = r("notes") & ""
+            If multiLevel Then GetBom(bomDT, ary(max, 0), ary, max, mode, True, num, level + 1)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Profit or loss over the vouchers dated dat1..dat2 (text) whose lines' department lies in
+    ''' dev1..dev2: credits less debits on the accounts outside groups 1-3, as an equity account
+    ''' (credit side) balances in FrmC16.
+    ''' </summary>
+    Public Function Get3318000(ByVal dat1 As String, ByVal dat2 As String, ByVal dev1 As String, ByVal dev2 As String) As Decimal
+        Dim dt As DataTable = SqlqueryP("select ifnull(sum(if(s.dc=0,s.mny,-s.mny)),0) as mny from acc_vouchersub s,acc_vouchermain m where s.id=m.id and m.dat>=@p0 and m.dat<=@p1 and ifnull(s.devid,'')>=@p2 and ifnull(s.devid,'')<=@p3 " &
+                                        "and s.accid in (select acc_subject.id from acc_subject,acc_class where acc_subject.classid=acc_class.id and acc_class.grpid not in ('1','2','3'))", "lc", dat1, dat2, dev1, dev2)
+        Return If(dt.Rows.Count > 0, UnMnyC(dt.Rows(0)("mny"), 2), 0D)
+    End Function
 #End Region
 
 #Region "Part 006 FormC1 C41-C54"

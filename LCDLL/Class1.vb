@@ -369,6 +369,11 @@ Public Module Class1
                                         "and s.accid in (select acc_subject.id from acc_subject,acc_class where acc_subject.classid=acc_class.id and acc_class.grpid not in ('1','2','3'))", "lc", dat1, dat2, dev1, dev2)
         Return If(dt.Rows.Count > 0, UnMnyC(dt.Rows(0)("mny"), 2), 0D)
     End Function
+
+    ' FrmC08's 7-argument GetBom, until part 004's arrives (drop this one then).
+    Public Sub GetBom(ByVal mainID As String, ByRef ary(,) As String, ByRef max As Integer, ByVal mode As String, ByVal multiLevel As Boolean, ByVal qty As Decimal, ByVal level As Integer)
+        GetBom(CType(Nothing, DataTable), mainID, ary, max, mode, multiLevel, qty, level)
+    End Sub
 #End Region
 
 #Region "Part 006 FormC1 C41-C54"

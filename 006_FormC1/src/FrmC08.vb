@@ -238,7 +238,7 @@ Public Class FrmC08
                 End If
                 num = Trim(DGV1("num", i).Value)
                 bln = Trim(DGV1("bln", i).Value)
-                haveBln = Trim(DGV1("haveBln", i).Value)
+                haveBln = Trim(DGV1("havebln", i).Value)
                 SqlqueryW("insert into C08tmp(itemno,itemname,num,bln,usr,haveBln,keyName) values('" & Replace(itemNo, "'", "''") & "','" & Replace(itemName, "'", "''") & "'," & num & "," & bln & ",'" & Replace(LogUsr, "'", "''") & "'," & haveBln & ",'" & Replace(keyName, "'", "''") & "')", "tmp", True)
             Next
 
@@ -261,7 +261,7 @@ Public Class FrmC08
         DGV1.Rows.Clear()
         DGV1.Columns.Clear()
         DGV1.Columns.Add("itemno", "料號")
-        DGV1.Columns.Add("itemname", "料品名稱")
+        DGV1.Columns.Add("itemName", "料品名稱")
         DGV1.Columns.Add("num", "需求量")
         DGV1.Columns.Add("bln", "庫存")
         DGV1.Columns.Add("havebln", "可用量")

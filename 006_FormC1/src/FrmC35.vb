@@ -241,10 +241,10 @@ Public Class FrmC35
 
                 If cpNum > 0 Then
                     DGV2.Item("cpno", DGV2.RowCount - 1).Value = cpNo
-                    DGV2.Item("cpSeq", DGV2.RowCount - 1).Value = cpSeq
-                    DGV2.Item("cpDat", DGV2.RowCount - 1).Value = cpDat
-                    DGV2.Item("cpNum", DGV2.RowCount - 1).Value = cpNum
-                    DGV2.Item("ticNotes", DGV2.RowCount - 1).Value = ticNotes
+                    DGV2.Item("cpseq", DGV2.RowCount - 1).Value = cpSeq
+                    DGV2.Item("cpdat", DGV2.RowCount - 1).Value = cpDat
+                    DGV2.Item("cpnum", DGV2.RowCount - 1).Value = cpNum
+                    DGV2.Item("ticnotes", DGV2.RowCount - 1).Value = ticNotes
                 End If
             Next
         End If
@@ -319,9 +319,9 @@ Public Class FrmC35
 
                 DGV1.Rows.Add()
                 DGV1.Item("ticno", DGV1.RowCount - 1).Value = ticNo
-                DGV1.Item("ticOrd", DGV1.RowCount - 1).Value = ticOrd
+                DGV1.Item("ticord", DGV1.RowCount - 1).Value = ticOrd
                 DGV1.Item("itemno", DGV1.RowCount - 1).Value = mainID
-                DGV1.Item("itemName", DGV1.RowCount - 1).Value = mainName
+                DGV1.Item("itemname", DGV1.RowCount - 1).Value = mainName
                 DGV1.Item("ticdat", DGV1.RowCount - 1).Value = ticDat
                 DGV1.Item("ticnum", DGV1.RowCount - 1).Value = ticNum
                 DGV1.Item("num", DGV1.RowCount - 1).Value = num
@@ -443,7 +443,7 @@ Public Class FrmC35
                 okNum = act + bln + cpNotIn - safeNum
 
                 DGV4.Item("itemno", DGV4.RowCount - 1).Value = itemNo
-                DGV4.Item("itemName", DGV4.RowCount - 1).Value = itemName
+                DGV4.Item("itemname", DGV4.RowCount - 1).Value = itemName
                 DGV4.Item("safenum", DGV4.RowCount - 1).Value = safeNum
                 DGV4.Item("act", DGV4.RowCount - 1).Value = act
                 DGV4.Item("bln", DGV4.RowCount - 1).Value = bln

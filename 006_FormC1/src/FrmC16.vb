@@ -284,7 +284,7 @@ Public Class FrmC16
             ' why its maximum has 20 added.
             mny3318000 = Get3318000("0001/01/01", dat1_1, devID1, devID2)
             PB1.Value = PB1.Value + 10
-            mny3319000 = Get3318000(StDat(dat1), StDat(dat2), devID1, devID2)
+            mny3319000 = Get3318000(StDat(dat1), dat2, devID1, devID2)
             PB1.Value = PB1.Value + 10
 
             For k = 0 To dtGrp.Rows.Count - 1

@@ -22,29 +22,6 @@ CREATE TABLE IF NOT EXISTS sal_month (
   say DECIMAL(18,2) DEFAULT 0,
   PRIMARY KEY (emid, mon)
 );
--- Online orders (FrmC50, FrmC51). -- also in FormC1 C06-C35
-CREATE TABLE IF NOT EXISTS pos_nettic_main (
-  id VARCHAR(20) NOT NULL PRIMARY KEY,
-  dat VARCHAR(10),
-  cusid VARCHAR(10),
-  clos INT,
-  buyname VARCHAR(50),
-  notes VARCHAR(200),
-  mny DECIMAL(18,2)
-);
--- also in FormC1 C06-C35
-CREATE TABLE IF NOT EXISTS pos_nettic_item (
-  id VARCHAR(20) NOT NULL,
-  seq INT NOT NULL,
-  itemno VARCHAR(30),
-  num DECIMAL(18,2),
-  price DECIMAL(18,2),
-  free DECIMAL(18,2),
-  total DECIMAL(18,2),
-  status VARCHAR(10),
-  buynotes VARCHAR(200),
-  PRIMARY KEY (id, seq)
-);
 -- Exception slips (異常處理單) charged to a supplier or an employee (FrmC53).
 CREATE TABLE IF NOT EXISTS excep_bas (
   id VARCHAR(20) NOT NULL PRIMARY KEY,

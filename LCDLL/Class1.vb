@@ -236,6 +236,95 @@ Public Module Class1
 #End Region
 
 #Region "Part 005 FormB4"
+    ''' <summary>A new id for a document of date dat in table: "yyyyMMdd" and the next 3-digit number of that day.</summary>
+    Private Function NewDocID(ByVal table As String, ByVal dat As String) As String
+        Dim prefix As String = Replace(dat, "/", "")
+        Dim last As String = SqlqueryP("select max(id) as id from " & table & " where id like @p0", "lc", prefix & "___").Rows(0)("id") & ""
+        Return prefix & Format(Val(Mid(last, Len(prefix) + 1)) + 1, "000")
+    End Function
+
+    ''' <summary>A new flow_main (processing order) id for date dat.</summary>
+    Public Function GetFlowID(ByVal dat As String) As String
+        Return NewDocID("flow_main", dat)
+    End Function
+
+    ''' <summary>A new pr_main (purchase return/allowance) id for date dat.</summary>
+    Public Function GetPRID(ByVal dat As String) As String
+        Return NewDocID("pr_main", dat)
+    End Function
+
+    ''' <summary>A new sa_main (sales return/allowance) id for date dat.</summary>
+    Public Function GetSAID(ByVal dat As String) As String
+        Return NewDocID("sa_main", dat)
+    End Function
+
+    ''' <summary>The times of day every half hour as "HHmm", 0000 to 2330.</summary>
+    Public Sub Set24Time(ByVal cbo As ComboBox)
+        cbo.Items.Clear()
+        For m As Integer = 0 To 23 * 60 + 30 Step 30
+            cbo.Items.Add(Format(m \ 60, "00") & Format(m Mod 60, "00"))
+        Next
+    End Sub
+
+    ''' <summary>cbo's items: FixLenW(id, 5) &amp; " " &amp; name for each row (id, name) of table.</summary>
+    Private Sub SetIdNames(ByVal cbo As ComboBox, ByVal table As String)
+        cbo.Items.Clear()
+        For Each r As DataRow In SqlqueryW("select id,name from " & table & " order by id", "lc", True).Rows
+            cbo.Items.Add(FixLenW(r("id") & "", 5) & " " & r("name"))
+        Next
+    End Sub
+
+    ''' <summary>The attendance kinds (emp_att_bas).</summary>
+    Public Sub SetEmpAtt(ByVal cbo As ComboBox)
+        SetIdNames(cbo, "emp_att_bas")
+    End Sub
+
+    ''' <summary>The pay kinds (sal_paykind).</summary>
+    Public Sub SetPayKind(ByVal cbo As ComboBox)
+        SetIdNames(cbo, "sal_paykind")
+    End Sub
+
+    ''' <summary>
+    ''' The rows of rs in aData: its columns but the last in columns 0, 1, ..., its last (the amount)
+    ''' in column amountCol; rsCnt = the last row index, -1 for none.
+    ''' </summary>
+    Private Sub ToRows(ByVal rs As DataTable, ByVal amountCol As Integer, ByRef aData(,) As String, ByRef rsCnt As Int32)
+        rsCnt = rs.Rows.Count - 1
+        ReDim aData(Math.Max(rsCnt, 0), amountCol)
+        Dim n As Integer = rs.Columns.Count - 1
+        For i As Integer = 0 To rsCnt
+            For c As Integer = 0 To n - 1
+                aData(i, c) = rs.Rows(i)(c) & ""
+            Next
+            aData(i, amountCol) = rs.Rows(i)(n) & ""
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The customer's sales (pos_out_main/pos_out_item) dated d1 to d2: per item row id, dat, cusid
+    ''' in columns 0-2 and the amount in column 14. Every caller passes flag True; it changes nothing.
+    ''' </summary>
+    Public Sub GetSrecMny(ByVal d1 As String, ByVal d2 As String, ByRef aData(,) As String, ByRef rsCnt As Int32, ByVal cusID As String, ByVal flag As Boolean)
+        ToRows(SqlqueryP("select m.id,m.dat,m.cusid,i.mny from pos_out_main m join pos_out_item i on i.id=m.id where m.cusid=@p0 and m.dat>=@p1 and m.dat<=@p2 order by m.dat,m.id", "lc", cusID, d1, d2), 14, aData, rsCnt)
+    End Sub
+
+    ''' <summary>
+    ''' The vendor's purchases received (cp_initem at the price of its cp_item line; cp_main.compid)
+    ''' dated d1 to d2: per receipt id, indat, compid in columns 0-2 and the amount in column 10.
+    ''' </summary>
+    Public Sub GetSpayMny(ByVal d1 As String, ByVal d2 As String, ByRef aData(,) As String, ByRef rsCnt As Int32, ByVal compID As String)
+        ToRows(SqlqueryP("select m.id,r.indat,m.compid,round(r.innum*i.price,2) from cp_initem r join cp_item i on i.id=r.id and i.seq=r.seq join cp_main m on m.id=r.id where m.compid=@p0 and r.indat>=@p1 and r.indat<=@p2 order by r.indat,m.id", "lc", compID, d1, d2), 10, aData, rsCnt)
+    End Sub
+
+    ''' <summary>Amount plus tax of the customer's sales return/allowance documents (sa_*) dated d1 to d2.</summary>
+    Public Function GetSaMny(ByVal cusID As String, ByVal d1 As String, ByVal d2 As String) As Decimal
+        Return UnMnyC(SqlqueryP("select sum(round(i.num*i.price,2)+i.say) from sa_main m join sa_item i on i.id=m.id where m.cusid=@p0 and m.dat>=@p1 and m.dat<=@p2", "lc", cusID, d1, d2).Rows(0)(0), 2)
+    End Function
+
+    ''' <summary>Amount plus tax of the vendor's purchase return/allowance documents (pr_*) dated d1 to d2.</summary>
+    Public Function GetPrMny(ByVal compID As String, ByVal d1 As String, ByVal d2 As String) As Decimal
+        Return UnMnyC(SqlqueryP("select sum(round(i.num*i.price,2)+i.say) from pr_main m join pr_item i on i.id=m.id where m.compid=@p0 and m.dat>=@p1 and m.dat<=@p2", "lc", compID, d1, d2).Rows(0)(0), 2)
+    End Function
 #End Region
 
 #Region "Part 006 FormC1 C06-C35"

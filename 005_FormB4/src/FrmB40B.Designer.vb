@@ -92,6 +92,17 @@ Partial Class FrmB40B
         Me.DGV1.RowTemplate.Height = 24
         Me.DGV1.Size = New System.Drawing.Size(768, 445)
         Me.DGV1.TabIndex = 1
+        Me.DGV1.Columns.Add("itemno", "料號")
+        Me.DGV1.Columns.Add("compid", "廠商")
+        Me.DGV1.Columns.Add("compname", "廠商名稱")
+        Me.DGV1.Columns.Add("procid", "製程")
+        Me.DGV1.Columns.Add("procname", "製程名稱")
+        Me.DGV1.Columns.Add("sokdat", "應完工日")
+        Me.DGV1.Columns.Add("dif1", "需求量")
+        Me.DGV1.Columns.Add("fdid", "加工單號")
+        For Each c As String In New String() {"itemno", "compid", "compname", "procid", "procname", "fdid"}
+            Me.DGV1.Columns(c).ReadOnly = True
+        Next
         '
         'FrmB40B
         '

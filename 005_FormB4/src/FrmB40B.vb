@@ -114,7 +114,7 @@ Public Class FrmB40B
             dif = UnMnyC(DGV1("dif1", i).Value, 2)
             sokDat = StDat(DGV1("sokdat", i).Value)
             procID = Trim(DGV1("procid", i).Value)
-            fdID = Trim(DGV1("fdID", i).Value)
+            fdID = Trim(DGV1("fdid", i).Value)
             '未完工廠商不為空白 未完工數量>0 流程單號是空白
             If compID <> "" And procID <> "" And dif > 0 And fdID = "" And SqlqueryW("select mainid from item_bom where mainid='" & SqlText(itemNo) & "'", "lc", True).Rows.Count > 0 Then
                 notes = ""

@@ -118,7 +118,7 @@ Public Class FrmB55
                 DGV1("seq", DGV1.RowCount - 1).Value = seq
                 DGV1("emid", DGV1.RowCount - 1).Value = emID
                 DGV1("emname", DGV1.RowCount - 1).Value = emName
-                DGV1("attID", DGV1.RowCount - 1).Value = attID
+                DGV1("attid", DGV1.RowCount - 1).Value = attID
                 DGV1("attname", DGV1.RowCount - 1).Value = attName
                 DGV1("dat1", DGV1.RowCount - 1).Value = dat1
                 DGV1("tim1", DGV1.RowCount - 1).Value = tim1
@@ -126,12 +126,12 @@ Public Class FrmB55
                 DGV1("tim2", DGV1.RowCount - 1).Value = tim2
                 DGV1("hh", DGV1.RowCount - 1).Value = hh
                 DGV1("notes", DGV1.RowCount - 1).Value = notes
-                DGV1("modifyUsr", DGV1.RowCount - 1).Value = modifyUsr
-                DGV1("modifyDat", DGV1.RowCount - 1).Value = modifyDat
+                DGV1("modifyusr", DGV1.RowCount - 1).Value = modifyUsr
+                DGV1("modifydat", DGV1.RowCount - 1).Value = modifyDat
                 DGV1("modifytim", DGV1.RowCount - 1).Value = modifyTim
-                DGV1("enableUsr", DGV1.RowCount - 1).Value = enableUsr
-                DGV1("enableDat", DGV1.RowCount - 1).Value = enableDat
-                DGV1("enableTim", DGV1.RowCount - 1).Value = enableTim
+                DGV1("enableusr", DGV1.RowCount - 1).Value = enableUsr
+                DGV1("enabledat", DGV1.RowCount - 1).Value = enableDat
+                DGV1("enabletim", DGV1.RowCount - 1).Value = enableTim
                 ' The approval box is set only when enable is exactly 1. Edit and delete check it
                 ' for True.
                 If enable = 1 Then
@@ -250,7 +250,7 @@ Public Class FrmB55
         SqlqueryW("delete from b55tmp where usr='" & SqlStr(LogUsr) & "'", "tmp", True)
         If DGV1.RowCount <= 0 Then Exit Sub
         '
-        emID = Trim(DGV1("emID", DGV1.CurrentRow.Index).Value)
+        emID = Trim(DGV1("emid", DGV1.CurrentRow.Index).Value)
         emName = ""
         If rsEMP.Rows.Count > 0 Then
             dr = rsEMP.Select("id='" & emID & "'")
@@ -361,8 +361,8 @@ Public Class FrmB55
         hh = 0
         notes = ""
         If DGV1.RowCount > 0 Then
-            emID = Trim(DGV1("emID", DGV1.CurrentRow.Index).Value)
-            emName = Trim(DGV1("emName", DGV1.CurrentRow.Index).Value)
+            emID = Trim(DGV1("emid", DGV1.CurrentRow.Index).Value)
+            emName = Trim(DGV1("emname", DGV1.CurrentRow.Index).Value)
             seq = UnMnyW(DGV1("seq", DGV1.CurrentRow.Index).Value)
             attID = Trim(DGV1("attid", DGV1.CurrentRow.Index).Value)
             attName = Trim(DGV1("attname", DGV1.CurrentRow.Index).Value)

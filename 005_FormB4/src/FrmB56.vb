@@ -87,7 +87,7 @@ Public Class FrmB56
             DGV1.Item("emname", DGV1.RowCount - 1).Value = emName
             DGV1.Item("seq", DGV1.RowCount - 1).Value = seq
             DGV1.Item("attid", DGV1.RowCount - 1).Value = attID
-            DGV1.Item("attName", DGV1.RowCount - 1).Value = attName
+            DGV1.Item("attname", DGV1.RowCount - 1).Value = attName
             DGV1.Item("dat1", DGV1.RowCount - 1).Value = dat1
             DGV1.Item("tim1", DGV1.RowCount - 1).Value = tim1
             DGV1.Item("dat2", DGV1.RowCount - 1).Value = dat2
@@ -101,8 +101,8 @@ Public Class FrmB56
         Next
     End Sub
     ''' <summary>
-    ''' Columns are rebuilt on every load. Column-name lookups are case-insensitive, which is why
-    ''' "attName" and "emName" elsewhere still resolve.
+    ''' Columns are rebuilt on every load. Cells are looked up by these names as spelled here: Mono's
+    ''' grid matches a column name case-sensitively.
     ''' </summary>
     Private Sub SetDGV1()
         DGV1.Rows.Clear()
@@ -193,7 +193,7 @@ Public Class FrmB56
             emID = Trim(rsEMP.Rows(I)("id") & "")
             emName = Trim(rsEMP.Rows(I)("name") & "")
             DGV2.Item("emid", DGV2.RowCount - 1).Value = emID
-            DGV2.Item("emName", DGV2.RowCount - 1).Value = emName
+            DGV2.Item("emname", DGV2.RowCount - 1).Value = emName
         Next
         ' Row 0 exists here because an empty employee table exits earlier.
         DGV2.CurrentCell = DGV2.Item("emid", 0)

@@ -91,27 +91,27 @@ Public Class FrmB57
                     End If
                 End If
 
-                ' Column names are looked up without regard to case, so "attID" and "payKindID"
-                ' find the columns added as "attid" and "paykindid".
+                ' Column names are spelled as added ("attid", "paykindid"): Mono's grid matches
+                ' them case-sensitively.
                 DGV1("seq", DGV1.RowCount - 1).Value = seq
                 DGV1("emid", DGV1.RowCount - 1).Value = emID
                 DGV1("emname", DGV1.RowCount - 1).Value = emName
-                DGV1("attID", DGV1.RowCount - 1).Value = attID
+                DGV1("attid", DGV1.RowCount - 1).Value = attID
                 DGV1("attname", DGV1.RowCount - 1).Value = attName
                 DGV1("dat1", DGV1.RowCount - 1).Value = dat1
                 DGV1("tim1", DGV1.RowCount - 1).Value = tim1
                 DGV1("dat2", DGV1.RowCount - 1).Value = dat2
                 DGV1("tim2", DGV1.RowCount - 1).Value = tim2
                 DGV1("hh", DGV1.RowCount - 1).Value = hh
-                DGV1("payKindID", DGV1.RowCount - 1).Value = payKindID
-                DGV1("payKindName", DGV1.RowCount - 1).Value = payKindName
+                DGV1("paykindid", DGV1.RowCount - 1).Value = payKindID
+                DGV1("paykindname", DGV1.RowCount - 1).Value = payKindName
                 DGV1("notes", DGV1.RowCount - 1).Value = notes
-                DGV1("modifyUsr", DGV1.RowCount - 1).Value = modifyUsr
-                DGV1("modifyDat", DGV1.RowCount - 1).Value = modifyDat
+                DGV1("modifyusr", DGV1.RowCount - 1).Value = modifyUsr
+                DGV1("modifydat", DGV1.RowCount - 1).Value = modifyDat
                 DGV1("modifytim", DGV1.RowCount - 1).Value = modifyTim
-                DGV1("enableUsr", DGV1.RowCount - 1).Value = enableUsr
-                DGV1("enableDat", DGV1.RowCount - 1).Value = enableDat
-                DGV1("enableTim", DGV1.RowCount - 1).Value = enableTim
+                DGV1("enableusr", DGV1.RowCount - 1).Value = enableUsr
+                DGV1("enabledat", DGV1.RowCount - 1).Value = enableDat
+                DGV1("enabletim", DGV1.RowCount - 1).Value = enableTim
                 If enable = 1 Then
                     DGV1("enable", DGV1.RowCount - 1).Value = True
                 End If
@@ -231,7 +231,7 @@ Public Class FrmB57
         ' Only this user's rows in b57tmp are cleared, so the report prints just the one slip and
         ' other users' slips stay intact.
         SqlqueryW("delete from b57tmp where usr='" & SqlStr(LogUsr) & "'", "tmp", True)
-        emID = Trim(DGV1("emID", DGV1.CurrentRow.Index).Value)
+        emID = Trim(DGV1("emid", DGV1.CurrentRow.Index).Value)
         emName = ""
         If rsEMP.Rows.Count > 0 Then
             dr = rsEMP.Select("id='" & emID & "'")
@@ -345,8 +345,8 @@ Public Class FrmB57
         notes = ""
         payKindID = ""
         If DGV1.RowCount > 0 Then
-            emID = Trim(DGV1("emID", DGV1.CurrentRow.Index).Value)
-            emName = Trim(DGV1("emName", DGV1.CurrentRow.Index).Value)
+            emID = Trim(DGV1("emid", DGV1.CurrentRow.Index).Value)
+            emName = Trim(DGV1("emname", DGV1.CurrentRow.Index).Value)
             seq = UnMnyW(DGV1("seq", DGV1.CurrentRow.Index).Value)
             attID = Trim(DGV1("attid", DGV1.CurrentRow.Index).Value)
             attName = Trim(DGV1("attname", DGV1.CurrentRow.Index).Value)
@@ -356,7 +356,7 @@ Public Class FrmB57
             tim2 = Trim(DGV1("tim2", DGV1.CurrentRow.Index).Value)
             notes = Trim(DGV1("notes", DGV1.CurrentRow.Index).Value)
             hh = UnMnyC(DGV1("hh", DGV1.CurrentRow.Index).Value, 2)
-            payKindID = Trim(DGV1("payKindID", DGV1.CurrentRow.Index).Value)
+            payKindID = Trim(DGV1("paykindid", DGV1.CurrentRow.Index).Value)
         End If
         ' The id is padded to five characters because DataSave and LoadSche read it back with
         ' Left(TextBox1.Text, 5).

@@ -88,15 +88,15 @@ Public Class FrmB58
                 DGV1("emname", DGV1.RowCount - 1).Value = emName
                 DGV1("seq", DGV1.RowCount - 1).Value = seq
                 DGV1("attid", DGV1.RowCount - 1).Value = attID
-                DGV1("attName", DGV1.RowCount - 1).Value = attName
+                DGV1("attname", DGV1.RowCount - 1).Value = attName
 
                 DGV1("dat1", DGV1.RowCount - 1).Value = dat1
                 DGV1("tim1", DGV1.RowCount - 1).Value = tim1
                 DGV1("dat2", DGV1.RowCount - 1).Value = dat2
                 DGV1("tim2", DGV1.RowCount - 1).Value = tim2
                 DGV1("hh", DGV1.RowCount - 1).Value = hh
-                DGV1("payKindid", DGV1.RowCount - 1).Value = payKindID
-                DGV1("payKindName", DGV1.RowCount - 1).Value = payKindName
+                DGV1("paykindid", DGV1.RowCount - 1).Value = payKindID
+                DGV1("paykindname", DGV1.RowCount - 1).Value = payKindName
                 DGV1("notes", DGV1.RowCount - 1).Value = notes
 
                 DGV1("modifyUsr", DGV1.RowCount - 1).Value = modifyUsr
@@ -220,7 +220,7 @@ Public Class FrmB58
             emID = Trim(rsEMP.Rows(i)("id") & "")
             emName = Trim(rsEMP.Rows(i)("name") & "")
             DGV2("emid", DGV2.RowCount - 1).Value = emID
-            DGV2("emName", DGV2.RowCount - 1).Value = emName
+            DGV2("emname", DGV2.RowCount - 1).Value = emName
         Next
 
         ' Setting CurrentCell gives LoadData3 a current DGV2 row to read the employee from.

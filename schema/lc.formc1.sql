@@ -9,13 +9,6 @@ CREATE TABLE IF NOT EXISTS item_flow (
   incompid VARCHAR(10),
   num DECIMAL(18,4)
 );
-CREATE TABLE IF NOT EXISTS item_bom (
-  mainid VARCHAR(30) NOT NULL,
-  childid VARCHAR(30) NOT NULL,
-  num DECIMAL(28,10),
-  seq INT,
-  notes VARCHAR(200)
-);
 -- Sales order lines (heads in tic_main); ticdat is the ship date. Only tic_item has a seq among
 -- the tables FrmC35 joins with it.
 CREATE TABLE IF NOT EXISTS tic_item (
@@ -49,26 +42,6 @@ CREATE TABLE IF NOT EXISTS pos_nettic_item (
   status VARCHAR(10),
   buynotes VARCHAR(200),
   PRIMARY KEY (id, seq)
-);
--- Purchases, their lines (cpdat = due date) and what was received on each line.
-CREATE TABLE IF NOT EXISTS cp_main (
-  id VARCHAR(20) NOT NULL PRIMARY KEY,
-  enable INT,
-  clos INT,
-  ticnotes VARCHAR(200)
-);
-CREATE TABLE IF NOT EXISTS cp_item (
-  id VARCHAR(20) NOT NULL,
-  seq INT NOT NULL,
-  itemno VARCHAR(30),
-  cpdat VARCHAR(10),
-  num DECIMAL(18,4),
-  PRIMARY KEY (id, seq)
-);
-CREATE TABLE IF NOT EXISTS cp_initem (
-  id VARCHAR(20) NOT NULL,
-  seq INT NOT NULL,
-  innum DECIMAL(18,4)
 );
 -- Cash accounts and their flows (mny: + receipt, - payment).
 CREATE TABLE IF NOT EXISTS acc_bas (

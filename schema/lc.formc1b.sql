@@ -32,20 +32,6 @@ CREATE TABLE IF NOT EXISTS excep_bas (
   dutyemid VARCHAR(5),
   mny DECIMAL(18,2)
 );
--- Purchase return/allowance slips (FrmC53). -- also in part 005/006
-CREATE TABLE IF NOT EXISTS pr_main (
-  id VARCHAR(20) NOT NULL PRIMARY KEY,
-  dat VARCHAR(10),
-  compid VARCHAR(10),
-  enable INT
-);
--- also in part 005/006
-CREATE TABLE IF NOT EXISTS pr_item (
-  id VARCHAR(20) NOT NULL,
-  num DECIMAL(18,2),
-  price DECIMAL(18,2),
-  say DECIMAL(18,2)
-);
 -- Work rows of the work orders (FrmC54, GetEmpAveEff): who did which process, when, how many.
 CREATE TABLE IF NOT EXISTS maker_work (
   makerid VARCHAR(20),
@@ -66,14 +52,6 @@ CREATE TABLE IF NOT EXISTS item_way (
   procid VARCHAR(10) NOT NULL,
   pph DECIMAL(18,2),
   PRIMARY KEY (itemno, procid)
-);
--- Leave (GetEmpVacHH). -- also in part 005
-CREATE TABLE IF NOT EXISTS emp_leave (
-  emid VARCHAR(5),
-  dat1 VARCHAR(10),
-  dat2 VARCHAR(10),
-  hh DECIMAL(18,2),
-  enable INT
 );
 -- Rework (GetReAct*): quantities of an item sent to a supplier for rework under a work order (+)
 -- and taken back (-); what is out as of a date is in process.

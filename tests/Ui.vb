@@ -26,12 +26,12 @@ Public Module Ui
     End Sub
 
     Private Sub Watcher_Tick(sender As Object, e As EventArgs) Handles watcher.Tick
-        If answers.Count = 0 Then watcher.Stop() : Exit Sub
         For Each f As Form In Application.OpenForms
             If Not f.Modal OrElse Not f.Visible Then Continue For
             Dim text = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
             Prompts.Add(If(text IsNot Nothing, CStr(text.GetValue(f)), f.Text))
-            Dim r = answers.Dequeue()
+            ' A prompt that the test did not expect is closed, so that the test fails instead of hanging.
+            Dim r = If(answers.Count > 0, answers.Dequeue(), DialogResult.Cancel)
             If TypeOf r Is DialogResult Then
                 f.DialogResult = CType(r, DialogResult)
             Else
@@ -44,6 +44,7 @@ Public Module Ui
     ''' <summary>Opens a screen as Start does, shown and loaded.</summary>
     Public Function Open(name As String) As Form
         LCDLL.Class1.LoadSettings()
+        Answer()
         Dim f = Start.Program.CreateForm(name)
         f.Show()
         Application.DoEvents()

@@ -105,6 +105,8 @@ Public Class FrmMain
                                 time1(i).Enabled = True
                                 fsw(i) = New System.IO.FileSystemWatcher
                                 fsw(i).Path = sDir
+                                ' Events reach the handlers on the form's thread one at a time.
+                                fsw(i).SynchronizingObject = Me
                                 fsw(i).IncludeSubdirectories = True
                                 fsw(i).NotifyFilter = System.IO.NotifyFilters.FileName Or _
                                         System.IO.NotifyFilters.DirectoryName Or _
@@ -338,8 +340,8 @@ Public Class FrmMain
         Dim iInt As Integer = LCDLL.Class1.UnMnyW(t1.Tag)
         Do While dgv1(iInt).RowCount > 0
             Dim iact As String = dgv1(iInt)("act", 0).Value
-            Dim isrc As String = dgv1(iInt)("sName", 0).Value
-            Dim itgt As String = dgv1(iInt)("tName", 0).Value
+            Dim isrc As String = dgv1(iInt)("sname", 0).Value
+            Dim itgt As String = dgv1(iInt)("tname", 0).Value
             Try
                 Select Case iact
                     Case "CHANGE" : My.Computer.FileSystem.CopyFile(isrc, itgt, True)

@@ -5,6 +5,8 @@
 set -euo pipefail
 cd "$(dirname "$0")"
 export MONO_IOMAP=all
+# The screens' Windows fonts (新細明體) are drawn with a CJK font here.
+export FONTCONFIG_FILE="$PWD/art/fonts.conf"
 # DB_SOCKET points the set-up at another MariaDB server than the system's (a developer's own).
 sql() { mysql -uroot ${DB_SOCKET:+--socket=$DB_SOCKET} "$@"; }
 

@@ -40,6 +40,8 @@ Public Module Class1
         dbPassword = TXTRead(f, "password")
         LogUsr = TXTRead(f, "usr")
         LogEmID = TXTRead(f, "emid")
+        hinetUser = TXTRead(f, "hinetuser")
+        hinetPW = TXTRead(f, "hinetpw")
     End Sub
 
     ''' <summary>The value stored under key in a file of key=value lines; "" when it is not there.</summary>
@@ -233,6 +235,103 @@ Public Module Class1
 #End Region
 
 #Region "Part 004 FormA1"
+    ' The account of the motor-vehicle office's value-added service (公路監理加值服務), from the settings.
+    Public hinetUser As String = ""
+    Public hinetPW As String = ""
+
+    ''' <summary>The name of a comp_bas.inoutall code, as the reserved rows _IN, _OUT and _REW name them.</summary>
+    Public Function GetFlowInOutAllName(ByVal code As String) As String
+        Select Case UCase(Trim(code & ""))
+            Case "IN" : Return "入庫"
+            Case "OUT" : Return "發料"
+            Case "ALL" : Return "重工"
+        End Select
+        Return ""
+    End Function
+
+    ''' <summary>Sets field from oldValue to newValue in every table of database db that has that column.</summary>
+    Public Sub ChangeFieldValue(ByVal field As String, ByVal db As String, ByVal oldValue As String, ByVal newValue As String)
+        For Each r As DataRow In SqlqueryP("select table_name,column_name from information_schema.columns where table_schema=@p0 and column_name=@p1", db, db, field).Rows
+            SqlqueryP("update `" & r(0) & "` set `" & r(1) & "`=@p0 where `" & r(1) & "`=@p1", db, newValue, oldValue)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Appends the BOM rows below mainID to ary after row max, depth first: (i,0) child id, (1) parent id,
+    ''' (2) quantity per parent, (3) quantity for qty parents, (4) child name, (5) seq, (6) level (level for
+    ''' mainID's own children, one more for each level down), (7) notes. With multiLevel every level is
+    ''' taken, else only the children. mode "CHILD" (downwards) is the one the screens use.
+    ''' </summary>
+    Public Sub GetBom(ByVal mainID As String, ByRef ary As String(,), ByRef max As Long, ByVal mode As String, ByVal multiLevel As Boolean, ByVal qty As Decimal, ByVal level As Integer)
+        For Each r As DataRow In SqlqueryP("select item_bom.childid,item_bom.num,item_bom.seq,item_bom.notes,item_bas.name from item_bom left join item_bas on item_bom.childid=item_bas.id where item_bom.mainid=@p0 order by item_bom.seq,item_bom.childid", "lc", mainID & "").Rows
+            Dim grown(CInt(max) + 1, 7) As String
+            For i As Integer = 0 To CInt(max)
+                For j As Integer = 0 To 7
+                    grown(i, j) = ary(i, j)
+                Next
+            Next
+            max += 1
+            ary = grown
+            Dim num As Decimal = UnMnyC(r("num"), 10)
+            ary(max, 0) = r("childid") & ""
+            ary(max, 1) = mainID
+            ary(max, 2) = num.ToString(CultureInfo.InvariantCulture)
+            ary(max, 3) = (num * qty).ToString(CultureInfo.InvariantCulture)
+            ary(max, 4) = r("name") & ""
+            ary(max, 5) = UnMnyW(r("seq")).ToString()
+            ary(max, 6) = level.ToString()
+            ary(max, 7) = r("notes") & ""
+            If multiLevel Then GetBom(ary(max, 0), ary, max, mode, True, num * qty, level + 1)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Fills tv with mainID's BOM: a root node for mainID and a node for each child under its parent
+    ''' (every level when multiLevel), each node's Name its item id; expandAll opens every node.
+    ''' </summary>
+    Public Sub TreeViewLoadBOM(ByVal mainID As String, ByVal mainName As String, ByVal tv As TreeView, ByVal expandAll As Boolean, ByVal multiLevel As Boolean)
+        tv.Nodes.Clear()
+        If mainID & "" = "" Then Exit Sub
+        Dim ary As String(,) = Nothing, max As Long = -1
+        GetBom(mainID, ary, max, "CHILD", multiLevel, 1, 1)
+        Dim path As New List(Of TreeNode) From {tv.Nodes.Add(mainID, mainID & " " & mainName)}
+        For i As Integer = 0 To CInt(max)
+            Dim lv As Integer = CInt(ary(i, 6))
+            path.RemoveRange(lv, path.Count - lv)
+            path.Add(path(lv - 1).Nodes.Add(ary(i, 0), ary(i, 0) & " " & ary(i, 4) & " × " & CDec(ary(i, 2)).ToString("0.##########", CultureInfo.InvariantCulture)))
+        Next
+        If expandAll Then tv.ExpandAll()
+    End Sub
+
+    ''' <summary>Fills cb with the item kinds, each as its id 5 wide, a space and its name.</summary>
+    Public Sub SetItemKid(ByVal cb As ToolStripComboBox)
+        cb.Items.Clear()
+        For Each r As DataRow In SqlqueryP("select id,name from item_kind order by id", "lc").Rows
+            cb.Items.Add(FixLenW(r("id") & "", 5) & " " & r("name"))
+        Next
+    End Sub
+
+    ''' <summary>The total of service order cwID: its lines (num × price) plus per percent, plus otherMny.</summary>
+    Public Function GetCarSumTotal(ByVal cwID As String) As Decimal
+        Dim m As DataTable = SqlqueryP("select per,otherMny,(select sum(num*price) from car_work_item where id=@p0) as linemny from car_work_main where id=@p0", "lc", cwID)
+        If m.Rows.Count = 0 Then Return 0
+        Return UnMnyC(UnMnyC(m.Rows(0)("linemny"), 2) * (1 + UnMnyC(m.Rows(0)("per"), 2) / 100) + UnMnyC(m.Rows(0)("otherMny"), 2), 2)
+    End Function
+
+    ''' <summary>Writes service order cwID into tmp.b38tmp for LogUsr (report B38): a row per line, each with the header.</summary>
+    Public Sub InsertIntoCarReport(ByVal cwID As String)
+        SqlqueryP("delete from b38tmp where usr=@p0", "tmp", LogUsr)
+        Dim m As DataTable = SqlqueryP("select car_work_main.*,cus_bas.name as cusname,pduct_bas.name as pductname from car_work_main left join cus_car on car_work_main.carid=cus_car.carid left join cus_bas on cus_car.cusid=cus_bas.id left join pduct_bas on cus_car.pductID=pduct_bas.id where car_work_main.id=@p0 limit 1", "lc", cwID)
+        If m.Rows.Count = 0 Then Exit Sub
+        Dim h As DataRow = m.Rows(0)
+        Dim total As Decimal = GetCarSumTotal(cwID)
+        For Each r As DataRow In SqlqueryP("select * from car_work_item where id=@p0 order by seq", "lc", cwID).Rows
+            Dim num As Decimal = UnMnyC(r("num"), 2), price As Decimal = UnMnyC(r("price"), 2)
+            SqlqueryP("insert into b38tmp(usr,id,carid,cusname,pductname,dat3,notes3,km,per,otherMny,total,seq,itemid,name,num,price,mny) values(@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,@p8,@p9,@p10,@p11,@p12,@p13,@p14,@p15,@p16)", "tmp",
+                      LogUsr, cwID, h("carid") & "", h("cusname") & "", h("pductname") & "", h("dat3") & "", h("notes3") & "", UnMnyC(h("km"), 2), UnMnyC(h("per"), 2),
+                      UnMnyC(h("otherMny"), 2), total, UnMnyW(r("seq")), r("itemid") & "", r("name") & "", num, price, UnMnyC(num * price, 2))
+        Next
+    End Sub
 #End Region
 
 #Region "Part 005 FormB4"

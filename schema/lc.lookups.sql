@@ -19,12 +19,18 @@ CREATE TABLE IF NOT EXISTS comp_bas (
   hides INT DEFAULT 0,
   runact INT DEFAULT 0,
   inoutAll VARCHAR(5),
-  qc INT DEFAULT 0
+  qc INT DEFAULT 0,
+  usr VARCHAR(20),
+  modifydat VARCHAR(10),
+  modifytim VARCHAR(6)
 );
 CREATE TABLE IF NOT EXISTS cus_bas (
   id VARCHAR(10) NOT NULL PRIMARY KEY,
   name VARCHAR(100),
-  cardid VARCHAR(30)
+  cardid VARCHAR(30),
+  usr VARCHAR(20),
+  modifydat VARCHAR(10),
+  modifytim VARCHAR(6)
 );
 CREATE TABLE IF NOT EXISTS emp_bas (
   id VARCHAR(5) NOT NULL PRIMARY KEY,
@@ -61,6 +67,20 @@ CREATE TABLE IF NOT EXISTS tic_main (
 CREATE TABLE IF NOT EXISTS cus_car (
   carid VARCHAR(20) NOT NULL,
   cusid VARCHAR(10) NOT NULL,
+  pductID VARCHAR(20),
+  master VARCHAR(50),
+  carcolor VARCHAR(20),
+  cc DECIMAL(18,2),
+  carNumber VARCHAR(30),
+  engNumber VARCHAR(30),
+  serviceKM DECIMAL(18,2),
+  oil VARCHAR(50),
+  insur1 VARCHAR(30),
+  insur2 VARCHAR(30),
+  notes VARCHAR(200),
+  modifyDat VARCHAR(10),
+  modifyTim VARCHAR(6),
+  usr VARCHAR(20),
   PRIMARY KEY (carid, cusid)
 );
 -- Departments (組室), whose ids acc_vouchersub.devid holds.

@@ -129,8 +129,8 @@ Public Class FrmA03
                 DGV1("addr2", DGV1.RowCount - 1).Value = addr2
                 DGV1("pscdname", DGV1.RowCount - 1).Value = pscdName
                 DGV1("job", DGV1.RowCount - 1).Value = job
-                DGV1("inoutAll", DGV1.RowCount - 1).Value = inoutAll
-                DGV1("inoutAllName", DGV1.RowCount - 1).Value = inoutAllName
+                DGV1("inoutall", DGV1.RowCount - 1).Value = inoutAll
+                DGV1("inoutallname", DGV1.RowCount - 1).Value = inoutAllName
 
                 If hides = 1 Then
                     DGV1("hides", DGV1.RowCount - 1).Value = True
@@ -283,7 +283,7 @@ Public Class FrmA03
             notes = DGV1("notes", I).Value
             tick = DGV1("tick", I).Value
             addr = DGV1("addr", I).Value
-            pscdName = DGV1("pscdName", I).Value
+            pscdName = DGV1("pscdname", I).Value
             job = DGV1("job", I).Value
 
             SqlqueryW("insert into a03tmp(id,name,pscd,tel,fax,web,notes,tick,addr,usr,pscdname,job) values('" & SqlText(id) & "','" & SqlText(names) & "','" & SqlText(pscd) & "','" & SqlText(tel) & "','" & SqlText(fax) & "','" & SqlText(web) & "','" & SqlText(notes) & "','" & SqlText(tick) & "','" & SqlText(addr) & "','" & SqlText(LogUsr) & "','" & SqlText(pscdName) & "','" & SqlText(job) & "')", "tmp", True)

@@ -50,12 +50,10 @@ Public Class FrmA06
                 notes = Trim(rs1.Rows(i)("notes") & "")
                 seq = UnMnyW(rs1.Rows(i)("seq"))
 
-                ' The grid looks up columns by name without regard to case, so "mainName" and
-                ' "childName" reach the "mainname" and "childname" columns.
                 DGV1("mainid", DGV1.RowCount - 1).Value = mainID
-                DGV1("mainName", DGV1.RowCount - 1).Value = mainName
-                DGV1("childID", DGV1.RowCount - 1).Value = childID
-                DGV1("childName", DGV1.RowCount - 1).Value = childName
+                DGV1("mainname", DGV1.RowCount - 1).Value = mainName
+                DGV1("childid", DGV1.RowCount - 1).Value = childID
+                DGV1("childname", DGV1.RowCount - 1).Value = childName
                 DGV1("num", DGV1.RowCount - 1).Value = num
                 DGV1("notes", DGV1.RowCount - 1).Value = notes
                 DGV1("seq", DGV1.RowCount - 1).Value = seq
@@ -634,7 +632,7 @@ Public Class FrmA06
                 seq = UnMnyW(rs1.Rows(i)("seq"))
 
                 DGV3("childid", DGV3.RowCount - 1).Value = childID
-                DGV3("childName", DGV3.RowCount - 1).Value = childName
+                DGV3("childname", DGV3.RowCount - 1).Value = childName
                 DGV3("num", DGV3.RowCount - 1).Value = num
                 DGV3("notes", DGV3.RowCount - 1).Value = notes
                 DGV3("seq", DGV3.RowCount - 1).Value = seq

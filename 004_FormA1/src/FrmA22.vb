@@ -47,8 +47,8 @@ Public Class FrmA22
         ' step.
         DGV1.Rows.Add()
         DGV1.Item("cusid", DGV1.RowCount - 1).Value = ""
-        DGV1.Item("cusName", DGV1.RowCount - 1).Value = "全部車輛"
-        DGV1.Item("cardID", DGV1.RowCount - 1).Value = ""
+        DGV1.Item("cusname", DGV1.RowCount - 1).Value = "全部車輛"
+        DGV1.Item("cardid", DGV1.RowCount - 1).Value = ""
         DGV1.Rows(DGV1.RowCount - 1).DefaultCellStyle.ForeColor = Color.Blue
         ' Freezing row 0 keeps the all-vehicles entry visible while scrolling.
         DGV1.Rows(0).Frozen = True
@@ -60,8 +60,8 @@ Public Class FrmA22
                 cusName = Trim(rs.Rows(i).Item("name") & "")
                 cardID = Trim(rs.Rows(i).Item("cardid") & "")
                 DGV1.Item("cusid", DGV1.RowCount - 1).Value = cusID
-                DGV1.Item("cusName", DGV1.RowCount - 1).Value = cusName
-                DGV1.Item("cardID", DGV1.RowCount - 1).Value = cardID
+                DGV1.Item("cusname", DGV1.RowCount - 1).Value = cusName
+                DGV1.Item("cardid", DGV1.RowCount - 1).Value = cardID
             Next i
             ' Setting CurrentCell raises DGV1.CellEnter, which also runs LoadData. When there are
             ' no customers, neither runs, and the vehicle and order grids keep their previous
@@ -74,7 +74,7 @@ Public Class FrmA22
 
     Private Sub SetDGV2()
         DGV2.Rows.Clear() : DGV2.Columns.Clear()
-        DGV2.Columns.Add("carID", "車牌號碼") : DGV2.Columns.Add("pductID", "車型") : DGV2.Columns.Add("pductName", "車型")
+        DGV2.Columns.Add("carid", "車牌號碼") : DGV2.Columns.Add("pductID", "車型") : DGV2.Columns.Add("pductName", "車型")
         DGV2.Columns.Add("master", "車主") : DGV2.Columns.Add("carcolor", "顏色") : DGV2.Columns.Add("cc", "排氣量cc")
         DGV2.Columns.Add("carNumber", "車身號碼") : DGV2.Columns.Add("engNumber", "引擎號碼") : DGV2.Columns.Add("servicekm", "保養里程")
         DGV2.Columns.Add("oil", "機油") : DGV2.Columns.Add("insur1", "強制險號") : DGV2.Columns.Add("insur2", "車險號碼")
@@ -84,7 +84,7 @@ Public Class FrmA22
         DGV2.Columns("master").Width = 80 : DGV2.Columns("carcolor").Width = 60 : DGV2.Columns("cc").Width = 60
         DGV2.Columns("carNumber").Width = 100 : DGV2.Columns("engNumber").Width = 100 : DGV2.Columns("servicekm").Width = 60
         DGV2.Columns("oil").Width = 80 : DGV2.Columns("insur1").Width = 100 : DGV2.Columns("insur2").Width = 100
-        DGV2.Columns("notes").Width = 150 : DGV2.Columns("modifyDat").Width = 80 : DGV2.Columns("modifytim").Width = 60
+        DGV2.Columns("notes").Width = 150 : DGV2.Columns("modifyDat").Width = 80 : DGV2.Columns("modifyTim").Width = 60
         DGV2.Columns("modifyUsr").Width = 80
         DGV2.Columns("pductName").Frozen = True
     End Sub
@@ -121,11 +121,11 @@ Public Class FrmA22
                 insur2 = Trim(rs.Rows(i).Item("insur2") & "") : notes = Trim(rs.Rows(i).Item("notes") & "")
                 modifyDat = Trim(rs.Rows(i).Item("modifyDat") & "") : modifyTim = Trim(rs.Rows(i).Item("modifyTim") & "")
                 modifyUsr = Trim(rs.Rows(i).Item("usr") & "")
-                DGV2.Item("carID", DGV2.RowCount - 1).Value = carID : DGV2.Item("pductID", DGV2.RowCount - 1).Value = pductID
+                DGV2.Item("carid", DGV2.RowCount - 1).Value = carID : DGV2.Item("pductID", DGV2.RowCount - 1).Value = pductID
                 DGV2.Item("pductName", DGV2.RowCount - 1).Value = pductName : DGV2.Item("master", DGV2.RowCount - 1).Value = master
-                DGV2.Item("carColor", DGV2.RowCount - 1).Value = carColor : DGV2.Item("cc", DGV2.RowCount - 1).Value = cc
+                DGV2.Item("carcolor", DGV2.RowCount - 1).Value = carColor : DGV2.Item("cc", DGV2.RowCount - 1).Value = cc
                 DGV2.Item("carNumber", DGV2.RowCount - 1).Value = carNumber : DGV2.Item("engNumber", DGV2.RowCount - 1).Value = engNumber
-                DGV2.Item("serviceKM", DGV2.RowCount - 1).Value = serviceKM : DGV2.Item("oil", DGV2.RowCount - 1).Value = oil
+                DGV2.Item("servicekm", DGV2.RowCount - 1).Value = serviceKM : DGV2.Item("oil", DGV2.RowCount - 1).Value = oil
                 DGV2.Item("insur1", DGV2.RowCount - 1).Value = insur1 : DGV2.Item("insur2", DGV2.RowCount - 1).Value = insur2
                 DGV2.Item("notes", DGV2.RowCount - 1).Value = notes : DGV2.Item("modifyDat", DGV2.RowCount - 1).Value = modifyDat
                 DGV2.Item("modifyTim", DGV2.RowCount - 1).Value = modifyTim : DGV2.Item("modifyUsr", DGV2.RowCount - 1).Value = modifyUsr
@@ -275,7 +275,7 @@ Public Class FrmA22
         DGV3.Columns("tim3").Width = 60 : DGV3.Columns("notes3").Width = 150 : DGV3.Columns("emid3").Width = 50
         DGV3.Columns("emname3").Width = 50 : DGV3.Columns("per").Width = 60
         DGV3.Columns("othermny").Width = 60 : DGV3.Columns("total").Width = 60 : DGV3.Columns("total2").Width = 60
-        DGV3.Columns("cusID").Width = 50 : DGV3.Columns("pductID").Width = 80 : DGV3.Columns("pductName").Width = 100
+        DGV3.Columns("cusid").Width = 50 : DGV3.Columns("pductID").Width = 80 : DGV3.Columns("pductName").Width = 100
         DGV3.Columns("master").Width = 80 : DGV3.Columns("carcolor").Width = 60 : DGV3.Columns("cc").Width = 60
         DGV3.Columns("carNumber").Width = 100 : DGV3.Columns("engNumber").Width = 100 : DGV3.Columns("servicekm").Width = 60
         DGV3.Columns("km").Width = 60

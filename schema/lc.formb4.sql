@@ -1,16 +1,5 @@
 -- Part 005 (FormB4): processing orders, return/allowance documents, leave and overtime, statements.
 
--- BOM lines (part 004 FrmA06 writes them; FrmB40B and part 006 read them).
-CREATE TABLE IF NOT EXISTS item_bom (
-  mainid VARCHAR(30) NOT NULL,
-  childid VARCHAR(30) NOT NULL,
-  num DECIMAL(28,10),
-  seq INT,
-  notes VARCHAR(200),
-  usr VARCHAR(20),
-  modifydat VARCHAR(10),
-  modifytim VARCHAR(6)
-);
 
 -- Processing (flow) orders, written by FrmB40B 轉加工單; ids from GetFlowID.
 CREATE TABLE IF NOT EXISTS flow_main (

@@ -1,6 +1,5 @@
 -- Part 005 (FormB4): processing orders, return/allowance documents, leave and overtime, statements.
 
-
 -- Processing (flow) orders, written by FrmB40B 轉加工單; ids from GetFlowID.
 CREATE TABLE IF NOT EXISTS flow_main (
   id VARCHAR(20) NOT NULL PRIMARY KEY,

@@ -10,6 +10,7 @@ Public Module Ui
     Public Prompts As New List(Of String)
     Private answers As New Queue(Of Object)
     Private WithEvents watcher As Timer
+    Private handling As New List(Of Form)
 
     ''' <summary>
     ''' Answers the next modal windows in turn: a DialogResult closes a message box or dialog with
@@ -26,8 +27,9 @@ Public Module Ui
     End Sub
 
     Private Sub Watcher_Tick(sender As Object, e As EventArgs) Handles watcher.Tick
-        For Each f As Form In Application.OpenForms
-            If Not f.Modal OrElse Not f.Visible Then Continue For
+        ' The topmost prompt: one opened from within a dialog comes after it.
+        For Each f As Form In Application.OpenForms.Cast(Of Form).Reverse()
+            If Not f.Modal OrElse Not f.Visible OrElse handling.Contains(f) Then Continue For
             Dim text = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
             Prompts.Add(If(text IsNot Nothing, CStr(text.GetValue(f)), f.Text))
             ' A prompt that the test did not expect is closed, so that the test fails instead of hanging.
@@ -35,7 +37,13 @@ Public Module Ui
             If TypeOf r Is DialogResult Then
                 f.DialogResult = CType(r, DialogResult)
             Else
-                CType(r, Action(Of Form))(f)
+                ' While the action runs (and pumps messages), only prompts opened above f are answered.
+                handling.Add(f)
+                Try
+                    CType(r, Action(Of Form))(f)
+                Finally
+                    handling.Remove(f)
+                End Try
             End If
             Exit Sub
         Next

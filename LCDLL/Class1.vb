@@ -292,33 +292,11 @@ Public Module Class1
         Next
     End Sub
 
-    ''' <summary>
-    ''' Appends the BOM rows below mainID to ary after row max, depth first: (i,0) child id, (1) parent id,
-    ''' (2) quantity per parent, (3) quantity for qty parents, (4) child name, (5) seq, (6) level (level for
-    ''' mainID's own children, one more for each level down), (7) notes. With multiLevel every level is
-    ''' taken, else only the children. mode "CHILD" (downwards) is the one the screens use.
-    ''' </summary>
+    ''' <summary>The BOM below mainID, read from item_bom as the 8-argument GetBom reads it.</summary>
     Public Sub GetBom(ByVal mainID As String, ByRef ary As String(,), ByRef max As Long, ByVal mode As String, ByVal multiLevel As Boolean, ByVal qty As Decimal, ByVal level As Integer)
-        For Each r As DataRow In SqlqueryP("select item_bom.childid,item_bom.num,item_bom.seq,item_bom.notes,item_bas.name from item_bom left join item_bas on item_bom.childid=item_bas.id where item_bom.mainid=@p0 order by item_bom.seq,item_bom.childid", "lc", mainID & "").Rows
-            Dim grown(CInt(max) + 1, 7) As String
-            For i As Integer = 0 To CInt(max)
-                For j As Integer = 0 To 7
-                    grown(i, j) = ary(i, j)
-                Next
-            Next
-            max += 1
-            ary = grown
-            Dim num As Decimal = UnMnyC(r("num"), 10)
-            ary(max, 0) = r("childid") & ""
-            ary(max, 1) = mainID
-            ary(max, 2) = num.ToString(CultureInfo.InvariantCulture)
-            ary(max, 3) = (num * qty).ToString(CultureInfo.InvariantCulture)
-            ary(max, 4) = r("name") & ""
-            ary(max, 5) = UnMnyW(r("seq")).ToString()
-            ary(max, 6) = level.ToString()
-            ary(max, 7) = r("notes") & ""
-            If multiLevel Then GetBom(ary(max, 0), ary, max, mode, True, num * qty, level + 1)
-        Next
+        Dim m As Integer = CInt(max)
+        GetBom(CType(Nothing, DataTable), mainID & "", ary, m, mode, multiLevel, qty, level)
+        max = m
     End Sub
 
     ''' <summary>
@@ -559,7 +537,8 @@ Public Module Class1
 
     ''' <summary>
     ''' Appends the children of mainID in item_bom (bomDT, read when Nothing) after row max of ary:
-    ''' (i, 0) = child, (3) = its quantity for qty of mainID, (4) = its name, (6) = level, (7) = notes;
+    ''' (i, 0) = child, (1) = its parent, (2) = its quantity per parent, (3) = its quantity for qty of
+    ''' mainID, (4) = its name, (5) = seq, (6) = level, (7) = notes;
     ''' with multiLevel their children follow each at level + 1. mode "CHILD" is the only one used.
     ''' </summary>
     Public Sub GetBom(ByRef bomDT As DataTable, ByVal mainID As String, ByRef ary(,) As String, ByRef max As Integer, ByVal mode As String, ByVal multiLevel As Boolean, ByVal qty As Decimal, ByVal level As Integer)
@@ -575,7 +554,10 @@ Public Module Class1
             max += 1
             Dim num As Decimal = UnMnyC(r("num"), 10) * qty
             ary(max, 0) = r("childid") & ""
+            ary(max, 1) = mainID
+            ary(max, 2) = UnMnyC(r("num"), 10).ToString(CultureInfo.InvariantCulture)
             ary(max, 3) = num.ToString(CultureInfo.InvariantCulture)
+            ary(max, 5) = UnMnyW(r("seq")).ToString()
             ary(max, 4) = r("name") & ""
             ary(max, 6) = CStr(level)
             ary(max, 7) = r("notes") & ""

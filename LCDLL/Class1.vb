@@ -319,10 +319,7 @@ Public Module Class1
 
     ''' <summary>Fills cb with the item kinds, each as its id 5 wide, a space and its name.</summary>
     Public Sub SetItemKid(ByVal cb As ToolStripComboBox)
-        cb.Items.Clear()
-        For Each r As DataRow In SqlqueryP("select id,name from item_kind order by id", "lc").Rows
-            cb.Items.Add(FixLenW(r("id") & "", 5) & " " & r("name"))
-        Next
+        SetIdNames(cb.ComboBox, "item_kind")
     End Sub
 
     ''' <summary>The total of service order cwID: its lines (num × price) plus per percent, plus otherMny.</summary>

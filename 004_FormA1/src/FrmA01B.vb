@@ -28,20 +28,6 @@ Public Class FrmA01B
     End Sub
 
     Protected Overrides Function Save() As Boolean
-        Dim newID As String = Value("id") & ""
-        If LenW(newID) <= 0 Or LenW(newID) > 10 Then
-            MsgBox("編號不可空白、超過 10 碼", MsgBoxStyle.Exclamation)
-            Return False
-        End If
-        If mode = "ADD" Then
-            If SqlqueryP("select id from cus_bas where id=@p0", "lc", newID).Rows.Count > 0 Then
-                MsgBox("編號：" & newID & " 已存在", MsgBoxStyle.Exclamation)
-                Return False
-            End If
-            SaveRow("cus_bas")
-        Else
-            SaveRow("cus_bas", {"id"}, {id})
-        End If
-        Return True
+        Return SaveByID("cus_bas", mode = "ADD", id)
     End Function
 End Class

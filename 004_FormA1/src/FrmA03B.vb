@@ -43,20 +43,8 @@ Public Class FrmA03B
     End Sub
 
     Protected Overrides Function Save() As Boolean
+        If Not SaveByID("comp_bas", mode = "ADD", id) Then Return False
         Dim newID As String = Value("id") & ""
-        If LenW(newID) <= 0 Or LenW(newID) > 10 Then
-            MsgBox("編號不可空白、超過 10 碼", MsgBoxStyle.Exclamation)
-            Return False
-        End If
-        If mode = "ADD" Then
-            If SqlqueryP("select id from comp_bas where id=@p0", "lc", newID).Rows.Count > 0 Then
-                MsgBox("編號：" & newID & " 已存在", MsgBoxStyle.Exclamation)
-                Return False
-            End If
-            SaveRow("comp_bas")
-        Else
-            SaveRow("comp_bas", {"id"}, {id})
-        End If
         Contacts.EndEdit()
         SqlqueryP("delete from comp_cont_bas where compid=@p0", "lc", newID)
         For Each r As DataGridViewRow In Contacts.Rows

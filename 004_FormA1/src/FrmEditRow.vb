@@ -82,6 +82,28 @@ Public Class FrmEditRow
         End If
     End Sub
 
+    ''' <summary>
+    ''' Saves the row of table keyed by its id box (1 to 10 wide): a new one must not exist yet, an
+    ''' edited one is updated where id = oldID. False, after a message, when the id will not do.
+    ''' </summary>
+    Protected Function SaveByID(ByVal table As String, ByVal adding As Boolean, ByVal oldID As String) As Boolean
+        Dim newID As String = Value("id") & ""
+        If LenW(newID) <= 0 Or LenW(newID) > 10 Then
+            MsgBox("編號不可空白、超過 10 碼", MsgBoxStyle.Exclamation)
+            Return False
+        End If
+        If adding Then
+            If SqlqueryP("select id from " & table & " where id=@p0", "lc", newID).Rows.Count > 0 Then
+                MsgBox("編號：" & newID & " 已存在", MsgBoxStyle.Exclamation)
+                Return False
+            End If
+            SaveRow(table)
+        Else
+            SaveRow(table, {"id"}, {oldID})
+        End If
+        Return True
+    End Function
+
     ''' <summary>Checks the boxes and saves; False keeps the dialog open.</summary>
     Protected Overridable Function Save() As Boolean
         Return True
